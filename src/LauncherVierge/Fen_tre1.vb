@@ -25,14 +25,14 @@ Partial Public Class Fenêtre1
             VelerSoftware_GeneralPlugin.EncryptOrDecryptFile(Application.StartupPath + "\config.txt.drk", Application.StartupPath + "\config.txt", VelerSoftware_GeneralPlugin.CreateKey(""), VelerSoftware_GeneralPlugin.CreateIV(""), VelerSoftware_GeneralPlugin.CryptoAction.ActionDecrypt)
         End If
 
-        Rapido_lecture = _computer.FileSystem.FileExists("C:\Windows\Temp\iconelauncherminecraft.ico")
+        Rapido_lecture = _computer.FileSystem.FileExists(Path.GetTempPath() & "iconelauncherminecraft.ico")
         If Rapido_lecture = True Then
-            _computer.FileSystem.DeleteFile("C:\Windows\Temp\iconelauncherminecraft.ico", FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+            _computer.FileSystem.DeleteFile(Path.GetTempPath() & "iconelauncherminecraft.ico", FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
         End If
 
-        Rapido_lecture = _computer.FileSystem.FileExists("C:\Windows\Temp\Fondlauncherminecraft.png")
+        Rapido_lecture = _computer.FileSystem.FileExists(Path.GetTempPath() & "Fondlauncherminecraft.png")
         If Rapido_lecture = True Then
-            _computer.FileSystem.DeleteFile("C:\Windows\Temp\Fondlauncherminecraft.png", FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+            _computer.FileSystem.DeleteFile(Path.GetTempPath() & "Fondlauncherminecraft.png", FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
         End If
 
         Rapido_lecture = _computer.FileSystem.FileExists(Application.StartupPath + "\.minecraft\7z.exe")
@@ -879,14 +879,14 @@ Partial Public Class Fenêtre1
             End If
         End If
 
-        Rapido_lecture = _computer.FileSystem.FileExists("C:\Windows\Temp\Fondlauncherminecraft.png")
+        Rapido_lecture = _computer.FileSystem.FileExists(Path.GetTempPath() & "Fondlauncherminecraft.png")
         If Rapido_lecture = True Then
-            Me.BackgroundImage = System.Drawing.Image.FromFile("C:\Windows\Temp\Fondlauncherminecraft.png")
+            Me.BackgroundImage = System.Drawing.Image.FromFile(Path.GetTempPath() & "Fondlauncherminecraft.png")
         Else
             Rapido_lecture = _computer.FileSystem.FileExists("" & Application.StartupPath & "\" & NomServeur & "\Fond.png")
             If Rapido_lecture = True Then
-                _computer.FileSystem.CopyFile("" & Application.StartupPath & "\" & NomServeur & "\Fond.png", "C:\Windows\Temp\Fondlauncherminecraft.png", True)
-                Me.BackgroundImage = System.Drawing.Image.FromFile("C:\Windows\Temp\Fondlauncherminecraft.png")
+                _computer.FileSystem.CopyFile("" & Application.StartupPath & "\" & NomServeur & "\Fond.png", Path.GetTempPath() & "Fondlauncherminecraft.png", True)
+                Me.BackgroundImage = System.Drawing.Image.FromFile(Path.GetTempPath() & "Fondlauncherminecraft.png")
             End If
         End If
 
@@ -895,14 +895,14 @@ Partial Public Class Fenêtre1
             linkLabel1.Text = "" & Sitewebzz & ""
         End If
 
-        Rapido_lecture = _computer.FileSystem.FileExists("C:\Windows\Temp\iconelauncherminecraft.ico")
+        Rapido_lecture = _computer.FileSystem.FileExists(Path.GetTempPath() & "iconelauncherminecraft.ico")
         If Rapido_lecture = True Then
-            Me.Icon = New System.Drawing.Icon("C:\Windows\Temp\iconelauncherminecraft.ico")
+            Me.Icon = New System.Drawing.Icon(Path.GetTempPath() & "iconelauncherminecraft.ico")
         Else
             Rapido_lecture = _computer.FileSystem.FileExists("" & Application.StartupPath & "\" & NomServeur & "\Icone.ico")
             If Rapido_lecture = True Then
-                _computer.FileSystem.CopyFile("" & Application.StartupPath & "\" & NomServeur & "\icone.ico", "C:\Windows\Temp\iconelauncherminecraft.ico", True)
-                Me.Icon = New System.Drawing.Icon("C:\Windows\Temp\iconelauncherminecraft.ico")
+                _computer.FileSystem.CopyFile("" & Application.StartupPath & "\" & NomServeur & "\Icone.ico", Path.GetTempPath() & "iconelauncherminecraft.ico", True)
+                Me.Icon = New System.Drawing.Icon(Path.GetTempPath() & "iconelauncherminecraft.ico")
             End If
         End If
 
@@ -1028,8 +1028,8 @@ Partial Public Class Fenêtre1
             If Rapido_lecture = True Then
                 jar_version_vieille = _computer.FileSystem.ReadAllText("" & Application.StartupPath & "\" & NomServeur & "\version.txt", System.Text.Encoding.UTF8)
                 jar_version_neuve = _computer.FileSystem.ReadAllText("" & Application.StartupPath & "\" & NomServeur & "\versiona.txt", System.Text.Encoding.UTF8)
-                _computer.FileSystem.DeleteFile("" & Application.StartupPath & "\" & NomServeur & "\Version.txt", FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
-                _computer.FileSystem.RenameFile("" & Application.StartupPath & "\" & NomServeur & "\Versiona.txt", "Version.txt")
+                _computer.FileSystem.DeleteFile("" & Application.StartupPath & "\" & NomServeur & "\version.txt", FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+                _computer.FileSystem.RenameFile("" & Application.StartupPath & "\" & NomServeur & "\versiona.txt", "version.txt")
 
                 If jar_version_neuve = "" & jar_version_vieille & "" Then
                 Else
@@ -1041,7 +1041,7 @@ Partial Public Class Fenêtre1
                         If Rapido_lecture = True Then
                             _computer.FileSystem.DeleteFile("" + Application.StartupPath + "\.minecraft\bin\minecraft.jar", FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
                         End If
-                        _computer.Network.DownloadFile("" & Lien_dossier_minecraft & "", "" + Application.StartupPath + "\.Minecraft.zip")
+                        _computer.Network.DownloadFile("" & Lien_dossier_minecraft & "", "" + Application.StartupPath + "\.minecraft.zip")
                         _computer.FileSystem.WriteAllText("" + Application.StartupPath + "\7z.bat", "@echo off" + System.Environment.NewLine + "7z.exe x .minecraft.zip -aoa", False, System.Text.Encoding.UTF8)
                         Shell("7z.bat", AppWinStyle.MinimizedFocus, False)
                     End If

@@ -34,11 +34,11 @@ Partial Public Class Fenêtre1
             If Verification_lors_sauvgarde_ = True Then
                 _computer.FileSystem.DeleteFile("" & Application.StartupPath & "\" & NomServeur & "\User.drk", FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
                 _computer.FileSystem.WriteAllText("" & Application.StartupPath & "\" & NomServeur & "\User.txt", "" & Nom_Uti & "" & Environment.NewLine & "" & Mdp_uti & "" & Environment.NewLine & "" & Ram_dedier & "" & Environment.NewLine & "End of user file", False, System.Text.Encoding.UTF8)
-                VelerSoftware_GeneralPlugin.EncryptOrDecryptFile("" & Application.StartupPath & "\" & NomServeur & "\user.txt", "" & Application.StartupPath & "\" & NomServeur & "\User.drk", VelerSoftware_GeneralPlugin.CreateKey(""), VelerSoftware_GeneralPlugin.CreateIV(""), VelerSoftware_GeneralPlugin.CryptoAction.ActionEncrypt)
+                VelerSoftware_GeneralPlugin.EncryptOrDecryptFile("" & Application.StartupPath & "\" & NomServeur & "\User.txt", "" & Application.StartupPath & "\" & NomServeur & "\User.drk", VelerSoftware_GeneralPlugin.CreateKey(""), VelerSoftware_GeneralPlugin.CreateIV(""), VelerSoftware_GeneralPlugin.CryptoAction.ActionEncrypt)
                 _computer.FileSystem.DeleteFile("" & Application.StartupPath & "\" & NomServeur & "\User.txt", FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
             Else
                 _computer.FileSystem.WriteAllText("" & Application.StartupPath & "\" & NomServeur & "\User.txt", "" & Nom_Uti & "" & Environment.NewLine & "" & Mdp_uti & "" & Environment.NewLine & "" & Ram_dedier & "" & Environment.NewLine & "End of user file", False, System.Text.Encoding.UTF8)
-                VelerSoftware_GeneralPlugin.EncryptOrDecryptFile("" & Application.StartupPath & "\" & NomServeur & "\user.txt", "" & Application.StartupPath & "\" & NomServeur & "\User.drk", VelerSoftware_GeneralPlugin.CreateKey(""), VelerSoftware_GeneralPlugin.CreateIV(""), VelerSoftware_GeneralPlugin.CryptoAction.ActionEncrypt)
+                VelerSoftware_GeneralPlugin.EncryptOrDecryptFile("" & Application.StartupPath & "\" & NomServeur & "\User.txt", "" & Application.StartupPath & "\" & NomServeur & "\User.drk", VelerSoftware_GeneralPlugin.CreateKey(""), VelerSoftware_GeneralPlugin.CreateIV(""), VelerSoftware_GeneralPlugin.CryptoAction.ActionEncrypt)
                 _computer.FileSystem.DeleteFile("" & Application.StartupPath & "\" & NomServeur & "\User.txt", FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
             End If
         Else
@@ -46,11 +46,11 @@ Partial Public Class Fenêtre1
             If Verification_lors_sauvgarde_ = True Then
                 _computer.FileSystem.DeleteFile("" & Application.StartupPath & "\" & NomServeur & "\User.drk", FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
                 _computer.FileSystem.WriteAllText("" & Application.StartupPath & "\" & NomServeur & "\User.txt", "" & Nom_Uti & "" & Environment.NewLine & "" & Environment.NewLine & "" & Ram_dedier & "" & Environment.NewLine & "End of user file", False, System.Text.Encoding.UTF8)
-                VelerSoftware_GeneralPlugin.EncryptOrDecryptFile("" & Application.StartupPath & "\" & NomServeur & "\user.txt", "" & Application.StartupPath & "\" & NomServeur & "\User.drk", VelerSoftware_GeneralPlugin.CreateKey(""), VelerSoftware_GeneralPlugin.CreateIV(""), VelerSoftware_GeneralPlugin.CryptoAction.ActionEncrypt)
+                VelerSoftware_GeneralPlugin.EncryptOrDecryptFile("" & Application.StartupPath & "\" & NomServeur & "\User.txt", "" & Application.StartupPath & "\" & NomServeur & "\User.drk", VelerSoftware_GeneralPlugin.CreateKey(""), VelerSoftware_GeneralPlugin.CreateIV(""), VelerSoftware_GeneralPlugin.CryptoAction.ActionEncrypt)
                 _computer.FileSystem.DeleteFile("" & Application.StartupPath & "\" & NomServeur & "\User.txt", FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
             Else
                 _computer.FileSystem.WriteAllText("" & Application.StartupPath & "\" & NomServeur & "\User.txt", "" & Nom_Uti & "" & Environment.NewLine & "" & Environment.NewLine & "" & Ram_dedier & "" & Environment.NewLine & "End of user file", False, System.Text.Encoding.UTF8)
-                VelerSoftware_GeneralPlugin.EncryptOrDecryptFile("" & Application.StartupPath & "\" & NomServeur & "\user.txt", "" & Application.StartupPath & "\" & NomServeur & "\User.drk", VelerSoftware_GeneralPlugin.CreateKey(""), VelerSoftware_GeneralPlugin.CreateIV(""), VelerSoftware_GeneralPlugin.CryptoAction.ActionEncrypt)
+                VelerSoftware_GeneralPlugin.EncryptOrDecryptFile("" & Application.StartupPath & "\" & NomServeur & "\User.txt", "" & Application.StartupPath & "\" & NomServeur & "\User.drk", VelerSoftware_GeneralPlugin.CreateKey(""), VelerSoftware_GeneralPlugin.CreateIV(""), VelerSoftware_GeneralPlugin.CryptoAction.ActionEncrypt)
                 _computer.FileSystem.DeleteFile("" & Application.StartupPath & "\" & NomServeur & "\User.txt", FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
             End If
         End If
