@@ -13,12 +13,14 @@ Partial Public Class Fenêtre1
             If fichier_config_dispo = True Then
                 MessageBox.Show("Fichier config.txt et config.txt.drk trouvé." + System.Environment.NewLine + "Impossible de continuer.", "Erreur", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Application.Exit()
+                Exit Sub
             End If
         Else
             If fichier_config_dispo = True Then
             Else
                 MessageBox.Show("Fichier config.txt(.drk) introuvable dans :" + System.Environment.NewLine + Application.StartupPath + System.Environment.NewLine + System.Environment.NewLine + "Demandez le à votre administrateur.", "Erreur", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Application.Exit()
+                Exit Sub
             End If
         End If
         If fichier_config_crypter_trouver = True Then
@@ -75,6 +77,7 @@ Partial Public Class Fenêtre1
             If NomServeur = "" Then
                 MessageBox.Show("Nom du serveur invalide.", "Erreur", MessageBoxButtons.OK, MessageBoxIcon.None)
                 Application.Exit()
+                Exit Sub
             End If
             Passagedepain = New StreamReader(Application.StartupPath + "\config.txt", True) '[1]
             Do While True
