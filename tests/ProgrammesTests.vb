@@ -6,7 +6,7 @@ Public Class ProgrammesTests
         lignes(34) = "Non"
         Preparer(lignes)
         Using fenetre = Demarrer()
-            Assert.Contains("net.minecraft.client.Minecraft ""--user=Steve"" ""--password=m""""d%%p"" ""127.0.0.1:25565"" -Xmx512M", Connecter(fenetre, "Steve", "m""d%p", False))
+            Assert.Contains("java -Xmx512M -Xms512M -cp minecraft.jar;lwjgl.jar;lwjgl_util.jar;jinput.jar; -Djava.library.path=natives net.minecraft.client.Minecraft ""--user=Steve"" ""--password=m""""d%%p"" ""127.0.0.1:25565""" & Environment.NewLine, Connecter(fenetre, "Steve", "m""d%p", False))
         End Using
 
         Using fenetre = Demarrer()
