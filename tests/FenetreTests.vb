@@ -53,11 +53,15 @@ Public Class FenetreTests
         Preparer(lignes)
         ZipDuJeu()
 
+        Dim jar = Path.Combine(Dossier, ".minecraft", "bin", "minecraft.jar")
         Using fenetre = Demarrer()
             Dim messages = Repondre(Sub() fenetre.button2.PerformClick())
             Assert.Equal({"Téléchargement et installation en cours...", "Mise a jour de Minecraft réussi."}, messages)
+            Assert.Equal("nouveau", File.ReadAllText(jar))
+            ' A second update finds the first one's zip.
+            File.WriteAllText(jar, "ancien")
+            Repondre(Sub() fenetre.button2.PerformClick())
+            Assert.Equal("nouveau", File.ReadAllText(jar))
         End Using
-        Assert.False(File.Exists(Path.Combine(Dossier, ".minecraft", "bin", "minecraft.jar")))
-        Assert.True(File.Exists(Path.Combine(Dossier, ".minecraft.zip")))
     End Sub
 End Class

@@ -30,7 +30,7 @@ Public Class ProgrammesTests
         Demarrer(messages).Dispose()
         Assert.Contains("Nouvelle version du .jar disponible. Téléchargement et installation en cours...", messages)
         Assert.Equal("2", File.ReadAllText(Path.Combine(Serveur, "version.txt")))
-        Assert.True(Attendre(Path.Combine(Dossier, "bin", "minecraft.jar")))
+        Assert.True(Attendre(Path.Combine(Dossier, ".minecraft", "bin", "minecraft.jar")))
     End Sub
 
     <Fact>

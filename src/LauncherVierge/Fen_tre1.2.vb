@@ -19,7 +19,10 @@ Partial Public Class Fenêtre1
 		If Rapido_lecture = True Then
 			_computer.FileSystem.DeleteFile(("" + Application.StartupPath + "\.minecraft\bin\minecraft.jar"), Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
 		End If
-		_computer.Network.DownloadFile((("" & Lien_dossier_minecraft)&""), "" + Application.StartupPath + "\.minecraft.zip")
+		_computer.Network.DownloadFile((("" & Lien_dossier_minecraft)&""), "" + Application.StartupPath + "\.minecraft.zip", "", "", False, 100000, True)
+		_computer.FileSystem.WriteAllText("" + Application.StartupPath + "\7z.bat", "@echo off" + System.Environment.NewLine + "7z.exe x .minecraft.zip -o.minecraft -aoa", False, System.Text.Encoding.UTF8)
+		ChDir(Application.StartupPath)
+		Shell("7z.bat", AppWinStyle.MinimizedFocus, True)
 		MessageBox.Show(("Mise a jour de Minecraft réussi."), "Réussi")
 	End Sub
 

@@ -1045,7 +1045,8 @@ Partial Public Class Fenêtre1
                             _computer.FileSystem.DeleteFile("" + Application.StartupPath + "\.minecraft\bin\minecraft.jar", FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
                         End If
                         _computer.Network.DownloadFile("" & Lien_dossier_minecraft & "", "" + Application.StartupPath + "\.minecraft.zip")
-                        _computer.FileSystem.WriteAllText("" + Application.StartupPath + "\7z.bat", "@echo off" + System.Environment.NewLine + "7z.exe x .minecraft.zip -aoa", False, System.Text.Encoding.UTF8)
+                        _computer.FileSystem.WriteAllText("" + Application.StartupPath + "\7z.bat", "@echo off" + System.Environment.NewLine + "7z.exe x .minecraft.zip -o.minecraft -aoa", False, System.Text.Encoding.UTF8)
+                        ChDir(Application.StartupPath)
                         Shell("7z.bat", AppWinStyle.MinimizedFocus, False)
                     End If
                 End If
