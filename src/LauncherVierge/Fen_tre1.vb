@@ -833,6 +833,7 @@ Partial Public Class Fenêtre1
         If Doitetrerelancer = True Then
             notifyIcon3.ShowBalloonTip(1000)
             Application.Restart()
+            Exit Sub
         End If
 
         If Lien_dossier_minecraft = "" Then
@@ -860,6 +861,7 @@ Partial Public Class Fenêtre1
                 DirOuU.CopyHere(DirSource.Items, 16)
                 MessageBox.Show("Veuillez relancer le launcher.", "Information", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Application.Exit()
+                Exit Sub
             End If
         Else
             If Rapido_lecture = True Then
@@ -879,6 +881,7 @@ Partial Public Class Fenêtre1
                 DirOuU.CopyHere(DirSource.Items, 16)
                 MessageBox.Show("Veuillez relancer le launcher.", "Information", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Application.Exit()
+                Exit Sub
             End If
         End If
 
