@@ -18,6 +18,7 @@ Public Class FenetreTests
             Assert.True(fenetre.pictureBox1.Visible)
             Assert.False(fenetre.pictureBox2.Visible)
             Assert.False(fenetre.toolStripDropDownButton2.Enabled)
+            Assert.False(fenetre.button2.Visible)
             Assert.Equal(New Point(25, 24), fenetre.button1.Location)
             Assert.Equal(New Size(600, 400), fenetre.Size)
         End Using

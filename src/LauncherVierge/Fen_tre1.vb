@@ -1022,7 +1022,7 @@ Partial Public Class Fenêtre1
             End If
         End If
 
-        If Lien_mise_a_jour_dossier_minecraft = "" Then
+        If Lien_mise_a_jour_dossier_minecraft = "" AndAlso Lien_dossier_minecraft <> "" Then
             button2.Enabled = True
             button2.Visible = True
         End If
