@@ -766,8 +766,8 @@ Partial Public Class Fenêtre1
             Else
                 Telechargement_a_faire = "" & Lienimage & ""
                 Telechargement_a_faire_emplacement = "" & Application.StartupPath & "\" & NomServeur & "\Fond.png"
-                backgroundWorker1.RunWorkerAsync("")
                 Telechargement_a_faire_fini = True
+                backgroundWorker1.RunWorkerAsync("")
                 timer1.Start()
                 Do While Telechargement_a_faire_fini = True
                 Loop
@@ -822,6 +822,7 @@ Partial Public Class Fenêtre1
             If Rapido_lecture = False Then
                 Telechargement_a_faire = "" & Son_au_lancement_perso & ""
                 Telechargement_a_faire_emplacement = "" & Application.StartupPath & "\" & NomServeur & "\Son.wav"
+                Telechargement_a_faire_fini = True
                 backgroundWorker4.RunWorkerAsync("")
                 timer4.Start()
                 Do While Telechargement_a_faire_fini = True
