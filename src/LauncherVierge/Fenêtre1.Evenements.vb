@@ -14,16 +14,16 @@ Partial Public Class Fenêtre1
 	Public backgroundWorker5 As System.ComponentModel.BackgroundWorker
 
 	Sub button2_Click(sender As System.Object, e As System.EventArgs)
-		MessageBox.Show(("Téléchargement et installation en cours..."), "Mise a jour")
-		Rapido_lecture=(_computer.FileSystem.FileExists("" + Application.StartupPath + "\.minecraft\bin\minecraft.jar"))
+		MessageBox.Show("Téléchargement et installation en cours...", "Mise a jour")
+		Rapido_lecture=_computer.FileSystem.FileExists("" + Application.StartupPath + "\.minecraft\bin\minecraft.jar")
 		If Rapido_lecture = True Then
-			_computer.FileSystem.DeleteFile(("" + Application.StartupPath + "\.minecraft\bin\minecraft.jar"), Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
+			_computer.FileSystem.DeleteFile("" + Application.StartupPath + "\.minecraft\bin\minecraft.jar", Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
 		End If
-		_computer.Network.DownloadFile((("" & Lien_dossier_minecraft)&""), "" + Application.StartupPath + "\.minecraft.zip", "", "", False, 100000, True)
+		_computer.Network.DownloadFile("" & Lien_dossier_minecraft & "", "" + Application.StartupPath + "\.minecraft.zip", "", "", False, 100000, True)
 		_computer.FileSystem.WriteAllText("" + Application.StartupPath + "\7z.bat", "@echo off" + System.Environment.NewLine + "7z.exe x .minecraft.zip -o.minecraft -aoa", False, System.Text.Encoding.UTF8)
 		ChDir(Application.StartupPath)
 		Shell("7z.bat", AppWinStyle.MinimizedFocus, True)
-		MessageBox.Show(("Mise a jour de Minecraft réussi."), "Réussi")
+		MessageBox.Show("Mise a jour de Minecraft réussi.", "Réussi")
 	End Sub
 
 	Sub linkLabel1_Click(sender As System.Object, e As System.EventArgs)
@@ -39,27 +39,27 @@ Partial Public Class Fenêtre1
 	End Sub
 
 	Sub backgroundWorker1_DoWork(sender As System.Object, e As System.ComponentModel.DoWorkEventArgs)
-		_computer.Network.DownloadFile((("" & Telechargement_a_faire)&""), (("" & Telechargement_a_faire_emplacement)&""))
+		_computer.Network.DownloadFile("" & Telechargement_a_faire & "", "" & Telechargement_a_faire_emplacement & "")
 		Telechargement_a_faire_fini=False
 	End Sub
 
 	Sub backgroundWorker2_DoWork(sender As System.Object, e As System.ComponentModel.DoWorkEventArgs)
-		_computer.Network.DownloadFile((("" & Telechargement_a_faire)&""), (("" & Telechargement_a_faire_emplacement)&""))
+		_computer.Network.DownloadFile("" & Telechargement_a_faire & "", "" & Telechargement_a_faire_emplacement & "")
 		Telechargement_a_faire_fini=False
 	End Sub
 
 	Sub backgroundWorker3_DoWork(sender As System.Object, e As System.ComponentModel.DoWorkEventArgs)
-		_computer.Network.DownloadFile((("" & Telechargement_a_faire)&""), (("" & Telechargement_a_faire_emplacement)&""))
+		_computer.Network.DownloadFile("" & Telechargement_a_faire & "", "" & Telechargement_a_faire_emplacement & "")
 		Telechargement_a_faire_fini=False
 	End Sub
 
 	Sub backgroundWorker4_DoWork(sender As System.Object, e As System.ComponentModel.DoWorkEventArgs)
-		_computer.Network.DownloadFile((("" & Telechargement_a_faire)&""), (("" & Telechargement_a_faire_emplacement)&""))
+		_computer.Network.DownloadFile("" & Telechargement_a_faire & "", "" & Telechargement_a_faire_emplacement & "")
 		Telechargement_a_faire_fini=False
 	End Sub
 
 	Sub backgroundWorker5_DoWork(sender As System.Object, e As System.ComponentModel.DoWorkEventArgs)
-		_computer.Network.DownloadFile((("" & Telechargement_a_faire)&""), (("" & Telechargement_a_faire_emplacement)&""))
+		_computer.Network.DownloadFile("" & Telechargement_a_faire & "", "" & Telechargement_a_faire_emplacement & "")
 		Telechargement_a_faire_fini=False
 	End Sub
 	
