@@ -27,7 +27,7 @@ Partial Public Class Fenêtre1
 	End Sub
 
 	Sub linkLabel1_Click(sender As System.Object, e As System.EventArgs)
-		Process.Start(Sitewebzz)
+		Process.Start(Lien_site_web)
 	End Sub
 
 	Sub pictureBox1_Click(sender As System.Object, e As System.EventArgs)

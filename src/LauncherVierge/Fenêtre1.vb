@@ -116,7 +116,7 @@ Partial Public Class Fenêtre1
             Do While True
                 Passagepain = Passagedepain.ReadLine()
                 Tableaudelecture.Add("" & Passagepain & "")
-                Sitewebzz = Tableaudelecture(4)
+                Lien_site_web = Tableaudelecture(4)
 
                 If Passagedepain.EndOfStream = True Then
                     Passagedepain.Close()
@@ -391,7 +391,7 @@ Partial Public Class Fenêtre1
             Do While True
                 Passagepain = Passagedepain.ReadLine()
                 Tableaudelecture.Add("" & Passagepain & "")
-                textbox_emplacement_y = Tableaudelecture(29)
+                textboxmdp_emplacement_y = Tableaudelecture(29)
 
                 If Passagedepain.EndOfStream = True Then
                     Passagedepain.Close()
@@ -413,7 +413,7 @@ Partial Public Class Fenêtre1
             Do While True
                 Passagepain = Passagedepain.ReadLine()
                 Tableaudelecture.Add("" & Passagepain & "")
-                textboxpseudo_empalcement_y = Tableaudelecture(31)
+                textboxpseudo_emplacement_y = Tableaudelecture(31)
 
                 If Passagedepain.EndOfStream = True Then
                     Passagedepain.Close()
@@ -435,7 +435,7 @@ Partial Public Class Fenêtre1
             Do While True
                 Passagepain = Passagedepain.ReadLine()
                 Tableaudelecture.Add("" & Passagepain & "")
-                twiiter_emplacement_y = Tableaudelecture(33)
+                twitter_emplacement_y = Tableaudelecture(33)
 
                 If Passagedepain.EndOfStream = True Then
                     Passagedepain.Close()
@@ -600,7 +600,7 @@ Partial Public Class Fenêtre1
             Do While True
                 Passagepain = Passagedepain.ReadLine()
                 Tableaudelecture.Add("" & Passagepain & "")
-                taille_buton_jar_x = Tableaudelecture(45)
+                taille_bouton_jar_x = Tableaudelecture(45)
 
                 If Passagedepain.EndOfStream = True Then
                     Passagedepain.Close()
@@ -611,7 +611,7 @@ Partial Public Class Fenêtre1
             Do While True
                 Passagepain = Passagedepain.ReadLine()
                 Tableaudelecture.Add("" & Passagepain & "")
-                taille_buton_jar_y = Tableaudelecture(46)
+                taille_bouton_jar_y = Tableaudelecture(46)
 
                 If Passagedepain.EndOfStream = True Then
                     Passagedepain.Close()
@@ -857,9 +857,9 @@ Partial Public Class Fenêtre1
                 timer5.Stop()
                 _computer.FileSystem.CreateDirectory("" + Application.StartupPath + "\.minecraft")
                 Dim Shell = New Shell32.Shell()
-                Dim DirOuU = Shell.NameSpace("" + Application.StartupPath + "\.minecraft\")
+                Dim DirDestination = Shell.NameSpace("" + Application.StartupPath + "\.minecraft\")
                 Dim DirSource = Shell.NameSpace("" + Application.StartupPath + "\.minecraft.zip")
-                DirOuU.CopyHere(DirSource.Items, 16)
+                DirDestination.CopyHere(DirSource.Items, 16)
                 MessageBox.Show("Veuillez relancer le launcher.", "Information", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Application.Exit()
                 Exit Sub
@@ -877,9 +877,9 @@ Partial Public Class Fenêtre1
                 timer5.Stop()
                 _computer.FileSystem.CreateDirectory("" + Application.StartupPath + "\.minecraft")
                 Dim Shell = New Shell32.Shell()
-                Dim DirOuU = Shell.NameSpace("" + Application.StartupPath + "\.minecraft\")
+                Dim DirDestination = Shell.NameSpace("" + Application.StartupPath + "\.minecraft\")
                 Dim DirSource = Shell.NameSpace("" + Application.StartupPath + "\.minecraft.zip")
-                DirOuU.CopyHere(DirSource.Items, 16)
+                DirDestination.CopyHere(DirSource.Items, 16)
                 MessageBox.Show("Veuillez relancer le launcher.", "Information", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Application.Exit()
                 Exit Sub
@@ -897,9 +897,9 @@ Partial Public Class Fenêtre1
             End If
         End If
 
-        If Sitewebzz = "" Then
+        If Lien_site_web = "" Then
         Else
-            linkLabel1.Text = "" & Sitewebzz & ""
+            linkLabel1.Text = "" & Lien_site_web & ""
         End If
 
         Rapido_lecture = _computer.FileSystem.FileExists(Path.GetTempPath() & "iconelauncherminecraft.ico")
@@ -955,13 +955,13 @@ Partial Public Class Fenêtre1
             label2.Location = New Point(labelmdp_emplacement_y, labelmdp_emplacement_x)
             checkBox1.Location = New Point(checkbox_emplacement_y, checkbox_emplacement_x)
             pictureBox1.Location = New Point(Facebook_emplacement_y, facebook_emplacement_x)
-            pictureBox2.Location = New Point(twiiter_emplacement_y, twitter_emplacement_x)
+            pictureBox2.Location = New Point(twitter_emplacement_y, twitter_emplacement_x)
             button1.Location = New Point(boutonlancement_emplacement_y, boutonlancement_emplacement_x)
             button2.Location = New Point(boutonjar_emplacement_y, boutonjar_emplacement_x)
             linkLabel1.Location = New Point(linklabel_emplacement_y, linklabel_emplacement_x)
-            textBox1.Location = New Point(textboxpseudo_empalcement_y, textboxpseudo_emplacement_x)
-            maskedTextBox1.Location = New Point(textbox_emplacement_y, textboxmdp_emplacement_x)
-            button2.Size = New Size(taille_buton_jar_x, taille_buton_jar_y)
+            textBox1.Location = New Point(textboxpseudo_emplacement_y, textboxpseudo_emplacement_x)
+            maskedTextBox1.Location = New Point(textboxmdp_emplacement_y, textboxmdp_emplacement_x)
+            button2.Size = New Size(taille_bouton_jar_x, taille_bouton_jar_y)
             button1.Size = New Size(taille_button_connect_x, taille_button_connect_y)
             checkBox1.Size = New Size(taille_checkbox_x, taille_checkbox_y)
             pictureBox1.Size = New Size(taille_facebook_x, taille_facebook_y)

@@ -25,17 +25,17 @@ Module Variables
     Message_a_afficher, Minecraftversionjeune, Minecraftversionvieille, Mode_solo, _
     Motdepasse, Nom_Uti, NomServeur, Passage, Passagedepain, _
     Passagepain, Passetout, Ram_dedier, _
-    Rapido_lecture, RetenirMdp, Sitewebzz, Son_au_lancement_perso, _
-    taille_buton_jar_x, taille_buton_jar_y, taille_button_connect_x, Telechargement_a_faire_fini, _
+    Rapido_lecture, RetenirMdp, Lien_site_web, Son_au_lancement_perso, _
+    taille_bouton_jar_x, taille_bouton_jar_y, taille_button_connect_x, Telechargement_a_faire_fini, _
     taille_button_connect_y, taille_checkbox_x, taille_checkbox_y, taille_facebook_x, _
     taille_facebook_y, taille_label_mdp_x, taille_label_mdp_y, taille_label_pseudo_x, _
     taille_label_pseudo_y, Taille_Launcher_X, Taille_Launcher_Y, taille_link_x, _
     taille_link_y, taille_textbox_mdp_x, taille_textbox_mdp_y, _
     taille_textbox_pseudo_x, taille_textbox_pseudo_y, taille_twitter_x, _
     taille_twitter_y, Telechargement_a_faire, Telechargement_a_faire_emplacement, _
-    Text_decripter, textbox_emplacement_y, textboxmdp_emplacement_x, _
-    textboxpseudo_empalcement_y, textboxpseudo_emplacement_x, texte_a_crypter, _
-    TOujours_vrais_deux, TrucouestMotdepasse, twiiter_emplacement_y, _
+    Text_decripter, textboxmdp_emplacement_y, textboxmdp_emplacement_x, _
+    textboxpseudo_emplacement_y, textboxpseudo_emplacement_x, texte_a_crypter, _
+    TOujours_vrais_deux, TrucouestMotdepasse, twitter_emplacement_y, _
     twitter_emplacement_x, Utilisateur, utilisateur_est_administrateur, _
     Variable_toujours_vrai, Variable_toujours_vrais, Varriable_inutiles, Verif_avant_suppresion, _
     Verif_avant_supprimer, Verification_dosser_serveur, verification_emplacement_user, _
@@ -81,7 +81,7 @@ Module Variables
     ''' <summary>
     ''' This list has no New, so it stays Nothing until something assigns it.
     ''' </summary>
-    Public troplol As List(Of Object) ' Sert a contenir les JAR 
+    Public Fichiers_jar As List(Of Object) ' Sert a contenir les JAR 
 
     ' Liste a renseigné 
     Public Contenu_de_user As New List(Of Object) ' Pas Besoin de le renseigner dans la liste
